@@ -69,9 +69,10 @@ Public Class Form1
         Dim Cell As DataGridViewRow
 
         ' Only rows selected as whole rows are removed; a selection of single cells closes
-        ' nothing.
+        ' nothing. The row goes through BindingSource1, since Mono's grid removes a bound row
+        ' from the view alone.
         For Each Cell In Me.DataGridView1.SelectedRows
-            Me.DataGridView1.Rows.Remove(Cell)
+            Me.BindingSource1.Remove(Cell.DataBoundItem)
         Next
 
     End Sub ' sub
@@ -810,21 +811,29 @@ Public Class Form1
 
             ' The schema must be read before binding. "ID3" must be a table in it, and the other
             ' handlers reach it as Tables(0), so it must be the first table.
-            .DataSource = Me.BindingSource1
             BindingSource1.DataSource = DataSet1
             BindingSource1.DataMember = "ID3"
+            ' Bound last: Mono's DataGridView makes no columns for a DataMember set after it.
+            .DataSource = Me.BindingSource1
 
         End With
+
+        ' The generated columns take their DataColumn's names; the file and directory columns are
+        ' renamed to the names that CellFormatting and FilenameToTIT2 use, before a saved layout
+        ' is applied by name. Mono's cells report Object as their ValueType unless the template
+        ' carries the column's, which the Edit menu and Dialog4 test for String.
+        For Each cl As DataGridViewColumn In Me.DataGridView1.Columns
+            cl.CellTemplate.ValueType = cl.ValueType
+            If cl.DataPropertyName = "File" OrElse cl.DataPropertyName = "Directory" Then
+                cl.Name = cl.DataPropertyName & "DataGridViewTextBoxColumn"
+            End If
+        Next cl ' cl
 
         Dim _DataGridViewSettings As DataGridViewSettings = Me.ReadDataGridViewSettings()
         If Not IsNothing(_DataGridViewSettings) Then
             ' This must follow the binding, because the columns exist only once DataMember is set.
             _DataGridViewSettings.SetDataGridView(Me.DataGridView1)
         End If
-
-        For Each cl As DataGridViewColumn In Me.DataGridView1.Columns
-
-        Next cl ' cl
 
     End Sub
 

@@ -383,7 +383,7 @@ Public Class NTableAdapter
 				_Encoding = TextEncodingTypeToEncoding(TIME.TextEncodingType)
 			End If
 			_DataRow("TIME information") = _
-				EncodingConvert(_Encoding, encoding.default, TIME.Duration.ToString)
+				EncodingConvert(_Encoding, encoding.default, TIME.Duration.ToString("hhmm"))
 		End If
 	End Sub
 
