@@ -204,7 +204,7 @@ Partial Class Form1
         DataGridViewCellStyle40.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle40.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.DataGridView1.RowHeadersDefaultCellStyle = DataGridViewCellStyle40
-        Me.DataGridView1.RowTemplate.Height = 18
+        Me.DataGridView1.RowTemplate.Height = 20
         Me.DataGridView1.Size = New System.Drawing.Size(278, 162)
         Me.DataGridView1.TabIndex = 0
         '

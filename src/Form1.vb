@@ -819,12 +819,13 @@ Public Class Form1
         End With
 
         ' The generated columns take their DataColumn's names; the file and directory columns are
-        ' renamed to the names that CellFormatting and FilenameToTIT2 use, before a saved layout
-        ' is applied by name. Mono's cells report Object as their ValueType unless the template
-        ' carries the column's, which the Edit menu and Dialog4 test for String.
+        ' renamed to the names that CellFormatting and FilenameToTIT2 use, keeping their headers,
+        ' before a saved layout is applied by name. Mono's cells report Object as their ValueType
+        ' unless the template carries the column's, which the Edit menu and Dialog4 test for String.
         For Each cl As DataGridViewColumn In Me.DataGridView1.Columns
             cl.CellTemplate.ValueType = cl.ValueType
             If cl.DataPropertyName = "File" OrElse cl.DataPropertyName = "Directory" Then
+                cl.HeaderText = cl.DataPropertyName
                 cl.Name = cl.DataPropertyName & "DataGridViewTextBoxColumn"
             End If
         Next cl ' cl

@@ -259,7 +259,9 @@ Public Class JobTests
     Public Sub Options_TheChosenEncodingIsKeptAndSavesTheFrames()
         StartWith("a.mp3")
         Dim fileName As String = Path.Combine(Folder, "a.mp3")
+        Global.Nammo.My.Settings.TextEncoding = "Unicode"
         For Each choice As String In {"ISO-8859-1", "Unicode"}
+            Dim saved As String = Global.Nammo.My.Settings.TextEncoding
             Dim shown As Object = Nothing
             Click(Form.OptionToolStripMenuItem, Sub(dialog)
                                                     Dim combo As ComboBox = CType(dialog, Dialog1).ComboBox1
@@ -267,6 +269,7 @@ Public Class JobTests
                                                     combo.SelectedItem = choice
                                                     Accept(dialog)
                                                 End Sub)
+            Assert.Equal(saved, shown)
             Global.Nammo.My.Settings.Save()
             Global.Nammo.My.Settings.Reload()
             Assert.Equal(choice, Global.Nammo.My.Settings.TextEncoding)
