@@ -247,9 +247,10 @@ Public MustInherit Class ID3TextFrame
         Dim textEncoding As Encoding = UltraID3.Latin1
         Dim start As Integer = 1
         If TextEncodingType = TextEncodingTypes.Unicode Then
-            textEncoding = Encoding.Unicode
-            If Data.Length >= 3 AndAlso Data(1) = &HFE AndAlso Data(2) = &HFF Then textEncoding = Encoding.BigEndianUnicode
-            If Data.Length >= 3 AndAlso CInt(Data(1)) + Data(2) = &HFF + &HFE Then start = 3
+            ' The byte-order mark, $FF $FE or $FE $FF, says which UTF-16 follows.
+            Dim bigEndian As Boolean = Data.Length >= 3 AndAlso Data(1) = &HFE AndAlso Data(2) = &HFF
+            textEncoding = If(bigEndian, Encoding.BigEndianUnicode, Encoding.Unicode)
+            If bigEndian OrElse (Data.Length >= 3 AndAlso Data(1) = &HFF AndAlso Data(2) = &HFE) Then start = 3
         End If
         ' A terminating null ends the text.
         Text = textEncoding.GetString(Data, start, Data.Length - start).Split(ChrW(0))(0)
