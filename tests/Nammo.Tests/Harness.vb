@@ -132,3 +132,17 @@ Friend Module Harness
     End Function
 
 End Module
+
+''' <summary>A test's temporary folder, and the Form1 it shows, both gone after the test.</summary>
+Public MustInherit Class FormTests
+    Implements IDisposable
+
+    Protected ReadOnly Folder As String = NewFolder()
+    Protected Form As Form1
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Form IsNot Nothing Then Form.Dispose()
+        IO.Directory.Delete(Folder, True)
+    End Sub
+
+End Class

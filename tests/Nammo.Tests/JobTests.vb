@@ -4,15 +4,7 @@ Imports System.IO
 
 ''' <summary>One test a job of shared/JOBS.md, through Form1 as the program shows it.</summary>
 Public Class JobTests
-    Implements IDisposable
-
-    Private ReadOnly Folder As String = NewFolder()
-    Private Form As Form1
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If Form IsNot Nothing Then Form.Dispose()
-        Directory.Delete(Folder, True)
-    End Sub
+    Inherits FormTests
 
     Private Function Song(ByVal Name As String) As String
         Return Mp3(Folder, Name, TextFrame("TIT2", "Title " & Name), TextFrame("TPE1", "アーティスト", True), TextFrame("TYER", "2001"),

@@ -2,15 +2,7 @@ Imports System.IO
 
 ''' <summary>The rules that the jobs rest on: frame forms, the grid's edges and options, the menus.</summary>
 Public Class RuleTests
-    Implements IDisposable
-
-    Private ReadOnly Folder As String = NewFolder()
-    Private Form As Form1
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If Form IsNot Nothing Then Form.Dispose()
-        Directory.Delete(Folder, True)
-    End Sub
+    Inherits FormTests
 
     Private Function Table() As DataTable
         Dim data As New DataSet
