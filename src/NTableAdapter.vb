@@ -57,7 +57,6 @@ Public Class NTableAdapter
 		Catch ex As ID3ZeroLengthFileException
 			Exit Function
 		End Try
-		' FillID3v1 is not called here, so the ID3v1 columns stay null.
 		If (_UltraID3.ID3v23Tag.FoundFlag) Then
 			DataRow("ID3v2") = True
 			FillID3v2(DataRow)
@@ -65,6 +64,7 @@ Public Class NTableAdapter
 			DataRow("ID3v2") = False
 		End If
 		FillMPEGFrame(DataRow)
+		FillID3v1(DataRow)
 		Try
 			_DataTable.Rows.Add(DataRow)
 		Catch ex As ConstraintException
@@ -977,10 +977,13 @@ Public Class NTableAdapter
 		Else
 			Dim TCOM As New ID3ComposersFrame()
 			TCOM.TextEncodingType = EncodingToTextEncodingType(_Encoding)
-			' The whole cell, line breaks included, becomes a single Composers entry. Multi-line
-			' text produced by FillTCOM is not split back into separate names.
-			TCOM.Composers.Add(EncodingConvert(Encoding.Default, _Encoding, _
-				_DataRow("TCOM information", DataRowVersion.Current).ToString))
+			' Each line of the cell, as FillTCOM writes them, becomes one Composers entry.
+			Dim sr As New IO.StringReader(_DataRow("TCOM information", DataRowVersion.Current).ToString)
+			Do
+				Dim strComposer As String = sr.ReadLine()
+				If IsNothing(strComposer) Then Exit Do
+				TCOM.Composers.Add(EncodingConvert(Encoding.Default, _Encoding, strComposer))
+			Loop
 			Dim tempFrameCollection As New ID3FrameCollection
 			tempFrameCollection.Add(TCOM)
 			_UltraID3.ID3v23Tag.Frames.ReplaceFrames(tempFrameCollection, FrameTypes.Composers)

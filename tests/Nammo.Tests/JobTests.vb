@@ -30,7 +30,8 @@ Public Class JobTests
     Public Sub Open_AddsOneRowPerNewNonEmptyFile()
         Form = Start()
         Dim a As String = Song("a.mp3")
-        Song("b.mp3")
+        Dim b As String = Song("b.mp3")
+        File.WriteAllBytes(b, File.ReadAllBytes(b).Concat(Latin1.GetBytes("TAGv1 title")).Concat(New Byte(116) {}).ToArray())
         File.WriteAllBytes(Path.Combine(Folder, "empty.mp3"), New Byte() {})
         Dim filter As String = Nothing
         Form.OpenFileDialog1.InitialDirectory = Folder
@@ -48,6 +49,7 @@ Public Class JobTests
         Assert.Equal("128", Cell(Form, "Bitrate index", 0))
         Assert.Equal("44100", Cell(Form, "Sampling frequency", 0))
         Assert.Equal("JointStereo", Cell(Form, "Mode", 0))
+        Assert.Equal({False, True, "v1 title"}, {Cell(Form, "ID3v1", 0), Cell(Form, "ID3v1", 1), Cell(Form, "Title", 1)})
     End Sub
 
     <Fact>
@@ -289,6 +291,8 @@ Public Class JobTests
             Assert.Equal("制作・著作", caption)
             Assert.Equal({"Nammo.exe  1.0.0.0", "SHGetFileInfo.dll  1.0.0.0", "UltraID3Lib.dll  1.0.0.0"}, files)
         Next
+        ' Application.ProductVersion, shown here and naming the layout's folder, when Nammo.exe runs.
+        Assert.Equal("1.0.0", FileVersionInfo.GetVersionInfo(GetType(Form1).Assembly.Location).ProductVersion)
     End Sub
 
     <Fact>

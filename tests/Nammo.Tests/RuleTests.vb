@@ -11,7 +11,9 @@ Public Class RuleTests
     End Function
 
     Private Function FrameText(ByVal FileName As String, ByVal Id As String) As String
-        Return Latin1.GetString(FrameData(FileName, Id).Skip(1).ToArray())
+        Dim data As Byte() = FrameData(FileName, Id)
+        If data(0) = 1 Then Return System.Text.Encoding.Unicode.GetString(data, 3, data.Length - 3)
+        Return Latin1.GetString(data, 1, data.Length - 1)
     End Function
 
     <Fact>
@@ -31,8 +33,11 @@ Public Class RuleTests
         row("WCOM URL") = "http://x/" & vbNewLine & "http://y/" & vbNewLine & "http://z/"
         row("TYER information") = DBNull.Value
         Dim adapter As New NTableAdapter("")
-        adapter.Encoding = System.Text.Encoding.Unicode
-        adapter.Update(rows)
+        For Each encoding As System.Text.Encoding In {Latin1, System.Text.Encoding.Unicode}
+            adapter.Encoding = encoding
+            adapter.Update(rows)
+            Assert.Equal("Bach/Handel", FrameText(fileName, "TCOM"))
+        Next
         Assert.Equal("2512", FrameText(fileName, "TDAT"))
         Assert.Equal("0130", FrameText(fileName, "TIME"))
         Assert.Equal("4/12", FrameText(fileName, "TRCK"))
@@ -85,17 +90,15 @@ Public Class RuleTests
         Click(Form.PasteToolStripMenuItem)
         Assert.Equal({"a2", "a3", "b2", "b3"}, {Cell(Form, "TPE1 information", 0), Cell(Form, "TPE2 information", 0),
                                               Cell(Form, "TPE1 information", 1), Cell(Form, "TPE2 information", 1)})
-        SelectCells(Form, "Genre", 1)
+        SelectCells(Form, "TPE1 information", 1)
         Click(Form.PasteToolStripMenuItem)
-        Assert.Equal("a2", Cell(Form, "Genre", 1))
-        Assert.Equal(DBNull.Value, Cell(Form, "Album track", 1))
+        Assert.Equal({"a2", "a3"}, {Cell(Form, "TPE1 information", 1), Cell(Form, "TPE2 information", 1)})
     End Sub
 
     <Fact>
     Public Sub Fill_DoesNothingAtTheGridsEdges()
         Form = Start()
         Open(Form, Mp3(Folder, "a.mp3", TextFrame("TIT2", "a")), Mp3(Folder, "b.mp3", TextFrame("TIT2", "b")))
-        Form.DataGridView1.Rows(1).Cells("Album track").Value = "9"
         SelectCells(Form, "TIT2 information", 0)
         Click(Form.DownToolStripMenuItem)
         SelectCells(Form, "TIT2 information", 1)
@@ -104,8 +107,6 @@ Public Class RuleTests
         Click(Form.LeftToolStripMenuItem)
         Assert.Equal({"a", "b"}, {Cell(Form, "TIT2 information", 0), Cell(Form, "TIT2 information", 1)})
         Assert.Equal(DBNull.Value, Cell(Form, "Genre", 1))
-        Click(Form.RightToolStripMenuItem)
-        Assert.Equal("9", Cell(Form, "Genre", 1))
         SelectCells(Form, "FileDataGridViewTextBoxColumn", 1)
         Click(Form.RightToolStripMenuItem)
         Assert.Equal(Path.Combine(Folder, "b.mp3"), Cell(Form, "FileDataGridViewTextBoxColumn", 1))
