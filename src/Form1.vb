@@ -568,7 +568,8 @@ Public Class Form1
     End Sub ' sub
 
     ''' <summary>
-    ''' Set by the editing TextBox's PreviewKeyDown, then consumed and cleared in CellValidating.
+    ''' Set by the editing TextBox's PreviewKeyDown, then consumed and cleared in CellValidating,
+    ''' or cleared after the key when no cell is left.
     ''' </summary>
     Private IsEdge As Boolean
 
@@ -597,6 +598,10 @@ Public Class Form1
         If (e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down) Then
             IsEdge = True
         End If
+
+        ' The flag is for this key alone. Where the grid has no cell to move to, as with Up in
+        ' the first row, no validation consumes it, so it is cleared once the key is handled.
+        Me.BeginInvoke(New MethodInvoker(Sub() IsEdge = False))
 
     End Sub ' sub
 

@@ -271,10 +271,10 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TCOM.TextEncodingType)
 			End If
+			' A refill replaces the column's text: the first name goes into the emptied column,
+			' and every later name is appended on a new line.
+			_DataRow("TCOM information") = DBNull.Value
 			For Each strComposer In TCOM.Composers
-				' The first name goes in only while the column is null; every later name is
-				' appended on a new line. On a row that already holds text, the names go after the
-				' existing text.
 				If _DataRow.IsNull("TCOM information") Then
 					_DataRow("TCOM information") = _
 							 EncodingConvert(_Encoding, Encoding.Default, strComposer)

@@ -48,6 +48,8 @@ Public Class RuleTests
         Assert.Equal("題名", again.Rows(0)("TIT2 information"))
         Assert.Equal(row("WCOM URL"), again.Rows(0)("WCOM URL"))
         Assert.Equal(row("TCOM information"), again.Rows(0)("TCOM information"))
+        Call New NTableAdapter(fileName).Fill(again.Rows(0), "TCOM information", Latin1)
+        Assert.Equal(row("TCOM information"), again.Rows(0)("TCOM information"))
     End Sub
 
     <Fact>
