@@ -17,11 +17,11 @@ Public Class Form1
         OpenFileDialog1.Filter = BratazoProject.SHGetFileInfo.GetFileType(".mp3") & " (*.mp3)|*.mp3|全てのファイル (*.*)|*.*"
 
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim table As String
+            Dim fileName As String
             Dim adapter As NTableAdapter
 
-            For Each table In OpenFileDialog1.FileNames
-                adapter = New NTableAdapter(table)
+            For Each fileName In OpenFileDialog1.FileNames
+                adapter = New NTableAdapter(fileName)
                 adapter.Fill(DataSet1.Tables(0))
             Next
         End If
@@ -30,13 +30,13 @@ Public Class Form1
     ' フォルダを指定してMP3ファイルを開く
     Private Sub FolderBrowseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FolderBrowseToolStripMenuItem.Click
         If FolderBrowserDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim table As String
+            Dim fileName As String
             Dim adapter As NTableAdapter
 
             ' GetFiles without a pattern returns every file in the folder itself, not subfolders
             ' and not only .mp3 files.
-            For Each table In Directory.GetFiles(FolderBrowserDialog1.SelectedPath)
-                adapter = New NTableAdapter(table)
+            For Each fileName In Directory.GetFiles(FolderBrowserDialog1.SelectedPath)
+                adapter = New NTableAdapter(fileName)
                 adapter.Fill(DataSet1.Tables(0))
             Next
         End If
@@ -66,13 +66,13 @@ Public Class Form1
     ' 選択行を閉じる
     Private Sub CloseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseToolStripMenuItem.Click
 
-        Dim Cell As DataGridViewRow
+        Dim Row As DataGridViewRow
 
         ' Only rows selected as whole rows are removed; a selection of single cells closes
         ' nothing. The row goes through BindingSource1, since Mono's grid removes a bound row
         ' from the view alone.
-        For Each Cell In Me.DataGridView1.SelectedRows
-            Me.BindingSource1.Remove(Cell.DataBoundItem)
+        For Each Row In Me.DataGridView1.SelectedRows
+            Me.BindingSource1.Remove(Row.DataBoundItem)
         Next
 
     End Sub ' sub
@@ -176,17 +176,17 @@ Public Class Form1
         ' データグリッドビューでセルが選択されている状態だった場合
         If Me.DataGridView1.SelectedCells.Count > 0 Then
 
-            Dim hasErrText As Boolean = False
+            Dim hasReadOnlyCell As Boolean = False
             Dim Cell As DataGridViewCell
 
             For Each Cell In Me.DataGridView1.SelectedCells
                 If Cell.ReadOnly Then
-                    hasErrText = True
+                    hasReadOnlyCell = True
                 End If
             Next
 
             ' 選択範囲に読み出し専用セルが存在する場合
-            If hasErrText Then
+            If hasReadOnlyCell Then
 
                 ' A read-only cell anywhere in the selection leaves only Copy enabled. Find and
                 ' replace is not set here and keeps its last state.
@@ -250,17 +250,17 @@ Public Class Form1
         ' データグリッドビューでセルが選択されている状態だった場合
         If Me.DataGridView1.SelectedCells.Count > 0 Then
 
-            Dim hasErrText As Boolean = False
+            Dim hasReadOnlyCell As Boolean = False
             Dim Cell As DataGridViewCell
 
             For Each Cell In Me.DataGridView1.SelectedCells
                 If Cell.ReadOnly Then
-                    hasErrText = True
+                    hasReadOnlyCell = True
                 End If
             Next
 
             ' 選択範囲に読み出し専用セルが存在する場合
-            If hasErrText Then
+            If hasReadOnlyCell Then
 
                 Me.CutContextStripMenuItem.Enabled = False
                 Me.CopyContextStripMenuItem.Enabled = True
@@ -318,10 +318,10 @@ Public Class Form1
 
     Private Sub DataGridView1_CellFormatting(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles DataGridView1.CellFormatting
 
-        Dim dgvwr As System.Windows.Forms.DataGridView = CType(sender, System.Windows.Forms.DataGridView)
+        Dim dataGridView As System.Windows.Forms.DataGridView = CType(sender, System.Windows.Forms.DataGridView)
         Dim isFormatted As Boolean = True
 
-        Select Case dgvwr.Columns(e.ColumnIndex).Name
+        Select Case dataGridView.Columns(e.ColumnIndex).Name
             Case "DirectoryDataGridViewTextBoxColumn"
                 ' Only the displayed text is shortened; Value keeps what the table holds.
                 e.Value = Path.GetDirectoryName(CStr(e.Value))
@@ -577,17 +577,17 @@ Public Class Form1
                                                                     ByVal e As PreviewKeyDownEventArgs)
 
         ' obtaining current TextBox
-        Dim dgw As DataGridViewTextBoxEditingControl = _
+        Dim editingTextBox As DataGridViewTextBoxEditingControl = _
             CType(sender, DataGridViewTextBoxEditingControl)
 
         ' SelectionStart is matched against 0 first. In an empty cell, where TextLength is also 0,
         ' only Left sets the flag.
-        Select Case dgw.SelectionStart
+        Select Case editingTextBox.SelectionStart
             Case 0
                 If e.KeyCode = Keys.Left Then
                     IsEdge = True
                 End If
-            Case dgw.TextLength
+            Case editingTextBox.TextLength
                 If e.KeyCode = Keys.Right Then
                     IsEdge = True
                 End If
