@@ -103,12 +103,9 @@ Public Class Form1
     ' クリップボードを展開する
     Private Sub PasteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PasteToolStripMenuItem.Click, PasteContextStripMenuItem.Click
 
-        Dim isCSV As Boolean = True
-
-        ' isCSV is always True, so this only tests whether the clipboard holds CSV. The fields are
-        ' then read from the plain-text format and split on tabs, which is how GetClipboardContent
-        ' lays out the grid's own copies.
-        If isCSV = My.Computer.Clipboard.ContainsText(TextDataFormat.CommaSeparatedValue) Then
+        ' When the clipboard holds CSV, the fields are read from the plain-text format and split
+        ' on tabs, which is how GetClipboardContent lays out the grid's own copies.
+        If My.Computer.Clipboard.ContainsText(TextDataFormat.CommaSeparatedValue) Then
 
             Dim tReader As New StringReader(My.Computer.Clipboard.GetText())
             Dim tParser As New TextFieldParser(tReader)
@@ -150,7 +147,7 @@ Public Class Form1
                 Next ary
             End If
 
-        ElseIf isCSV = My.Computer.Clipboard.ContainsText(TextDataFormat.Text) Then
+        ElseIf My.Computer.Clipboard.ContainsText(TextDataFormat.Text) Then
             Dim TempTxt As String = My.Computer.Clipboard.GetText()
 
             For Each Cell As DataGridViewCell In Me.DataGridView1.SelectedCells
@@ -228,7 +225,7 @@ Public Class Form1
     ' 「なんもについて」を選択した時に起動される
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
 
-        MessageBox.Show("" & My.Application.Info.ProductName & " " & System.Windows.Forms.Application.ProductVersion & " β" & vbCrLf & My.Application.Info.Copyright _
+        MessageBox.Show(My.Application.Info.ProductName & " " & System.Windows.Forms.Application.ProductVersion & " β" & vbCrLf & My.Application.Info.Copyright _
         , "制作・著作" _
         , MessageBoxButtons.OK _
         , MessageBoxIcon.Information _
@@ -609,11 +606,11 @@ Public Class Form1
 
     Private Sub DataGridView1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView1.KeyDown
 
-        Select Case CType(e.Modifiers, Integer)
+        Select Case e.Modifiers
 
             ' Modifiers must equal Control exactly, so Ctrl+Shift+Enter does nothing here.
             Case Keys.Control ' このフォームのCtrlキーが押されていた場合
-                Select Case CType(e.KeyCode, Integer)
+                Select Case e.KeyCode
 
                     Case Keys.Enter ' Enterキーが押されていた場合
                         Dim Cell As DataGridViewCell
@@ -862,10 +859,7 @@ Public Class Form1
         Dim fs As New FileStream(configPath, FileMode.Open)
 
         Try
-            Dim ht As DataGridViewSettings = _
-                DirectCast(xmlSer.Deserialize(fs), DataGridViewSettings)
-
-            Return ht
+            Return DirectCast(xmlSer.Deserialize(fs), DataGridViewSettings)
         Finally
             fs.Close()
         End Try

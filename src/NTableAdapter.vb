@@ -841,8 +841,7 @@ Public Class NTableAdapter
 	''' frame and MPEG header columns; otherwise the DataRow indexer throws ArgumentException.
 	''' </summary>
 	Public Function GetData() As DataTable
-		Dim DataTable As New DataTable()
-		Return DataTable
+		Return New DataTable()
 	End Function
 
 #Region "Update"
