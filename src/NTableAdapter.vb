@@ -242,7 +242,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TALB.TextEncodingType)
 			End If
-			_DataRow("TALB information") = EncodingConvert(_Encoding, encoding.default, TALB.Album)
+			_DataRow("TALB information") = EncodingConvert(_Encoding, Encoding.Default, TALB.Album)
 		End If
 	End Sub
 
@@ -258,7 +258,7 @@ Public Class NTableAdapter
 			' leaves the column null, and UpdateTBPM then removes the frame.
 			If TBPM.BeatsPerMinute Then
 				_DataRow("TBPM information") = _
-					EncodingConvert(_Encoding, encoding.default, TBPM.BeatsPerMinute)
+					EncodingConvert(_Encoding, Encoding.Default, TBPM.BeatsPerMinute)
 			End If
 		End If
 	End Sub
@@ -359,7 +359,7 @@ Public Class NTableAdapter
 				_Encoding = TextEncodingTypeToEncoding(TEXT.TextEncodingType)
 			End If
 			_DataRow("TEXT information") = _
-				EncodingConvert(_Encoding, encoding.default, TEXT.Lyricist)
+				EncodingConvert(_Encoding, Encoding.Default, TEXT.Lyricist)
 		End If
 	End Sub
 
@@ -371,7 +371,7 @@ Public Class NTableAdapter
 				_Encoding = TextEncodingTypeToEncoding(TFLT.TextEncodingType)
 			End If
 			_DataRow("TFLT information") = _
-				EncodingConvert(_Encoding, encoding.default, TFLT.FileType)
+				EncodingConvert(_Encoding, Encoding.Default, TFLT.FileType)
 		End If
 	End Sub
 
@@ -383,7 +383,7 @@ Public Class NTableAdapter
 				_Encoding = TextEncodingTypeToEncoding(TIME.TextEncodingType)
 			End If
 			_DataRow("TIME information") = _
-				EncodingConvert(_Encoding, encoding.default, TIME.Duration.ToString("hhmm"))
+				EncodingConvert(_Encoding, Encoding.Default, TIME.Duration.ToString("hhmm"))
 		End If
 	End Sub
 
@@ -395,7 +395,7 @@ Public Class NTableAdapter
 				_Encoding = TextEncodingTypeToEncoding(TIT1.TextEncodingType)
 			End If
 			_DataRow("TIT1 information") = _
-				EncodingConvert(_Encoding, encoding.default, TIT1.ContentGroupDescription)
+				EncodingConvert(_Encoding, Encoding.Default, TIT1.ContentGroupDescription)
 		End If
 	End Sub
 
@@ -407,7 +407,7 @@ Public Class NTableAdapter
 				_Encoding = TextEncodingTypeToEncoding(TIT2.TextEncodingType)
 			End If
 			_DataRow("TIT2 information") = _
-				EncodingConvert(_Encoding, encoding.default, TIT2.Title)
+				EncodingConvert(_Encoding, Encoding.Default, TIT2.Title)
 		End If
 	End Sub
 
@@ -419,7 +419,7 @@ Public Class NTableAdapter
 				_Encoding = TextEncodingTypeToEncoding(TIT3.TextEncodingType)
 			End If
 			_DataRow("TIT3 information") = _
-				EncodingConvert(_Encoding, encoding.default, TIT3.Subtitle)
+				EncodingConvert(_Encoding, Encoding.Default, TIT3.Subtitle)
 		End If
 	End Sub
 
@@ -431,7 +431,7 @@ Public Class NTableAdapter
 				_Encoding = TextEncodingTypeToEncoding(TKEY.TextEncodingType)
 			End If
 			_DataRow("TKEY information") = _
-				EncodingConvert(_Encoding, encoding.default, TKEY.InitialKey)
+				EncodingConvert(_Encoding, Encoding.Default, TKEY.InitialKey)
 		End If
 	End Sub
 
@@ -455,7 +455,7 @@ Public Class NTableAdapter
 				_Encoding = TextEncodingTypeToEncoding(TLEN.TextEncodingType)
 			End If
 			_DataRow("TLEN information") = _
-				EncodingConvert(_Encoding, encoding.default, CStr(TLEN.DurationMilliseconds))
+				EncodingConvert(_Encoding, Encoding.Default, CStr(TLEN.DurationMilliseconds))
 		End If
 	End Sub
 
@@ -467,7 +467,7 @@ Public Class NTableAdapter
 				_Encoding = TextEncodingTypeToEncoding(TMED.TextEncodingType)
 			End If
 			_DataRow("TMED information") = _
-				EncodingConvert(_Encoding, encoding.default, TMED.MediaType)
+				EncodingConvert(_Encoding, Encoding.Default, TMED.MediaType)
 		End If
 	End Sub
 
@@ -478,7 +478,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TOAL.TextEncodingType)
 			End If
-			_DataRow("TOAL information") = EncodingConvert(_Encoding, encoding.default, TOAL.OriginalAlbum)
+			_DataRow("TOAL information") = EncodingConvert(_Encoding, Encoding.Default, TOAL.OriginalAlbum)
 		End If
 	End Sub
 
@@ -489,7 +489,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TOFN.TextEncodingType)
 			End If
-			_DataRow("TOFN information") = EncodingConvert(_Encoding, encoding.default, TOFN.OriginalFileName)
+			_DataRow("TOFN information") = EncodingConvert(_Encoding, Encoding.Default, TOFN.OriginalFileName)
 		End If
 	End Sub
 
@@ -500,7 +500,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TOLY.TextEncodingType)
 			End If
-			_DataRow("TOLY information") = EncodingConvert(_Encoding, encoding.default, TOLY.OriginalLyricist)
+			_DataRow("TOLY information") = EncodingConvert(_Encoding, Encoding.Default, TOLY.OriginalLyricist)
 		End If
 	End Sub
 
@@ -511,7 +511,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TOPE.TextEncodingType)
 			End If
-			_DataRow("TOPE information") = EncodingConvert(_Encoding, encoding.default, TOPE.OriginalArtist)
+			_DataRow("TOPE information") = EncodingConvert(_Encoding, Encoding.Default, TOPE.OriginalArtist)
 		End If
 	End Sub
 
@@ -522,7 +522,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TORY.TextEncodingType)
 			End If
-			_DataRow("TORY information") = EncodingConvert(_Encoding, encoding.default, TORY.OriginalYear)
+			_DataRow("TORY information") = EncodingConvert(_Encoding, Encoding.Default, TORY.OriginalYear)
 		End If
 	End Sub
 
@@ -533,7 +533,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TOWN.TextEncodingType)
 			End If
-			_DataRow("TOWN information") = EncodingConvert(_Encoding, encoding.default, TOWN.FileOwner)
+			_DataRow("TOWN information") = EncodingConvert(_Encoding, Encoding.Default, TOWN.FileOwner)
 		End If
 	End Sub
 
@@ -544,7 +544,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TPE1.TextEncodingType)
 			End If
-			_DataRow("TPE1 information") = EncodingConvert(_Encoding, encoding.default, TPE1.Artist)
+			_DataRow("TPE1 information") = EncodingConvert(_Encoding, Encoding.Default, TPE1.Artist)
 		End If
 	End Sub
 
@@ -555,7 +555,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TPE2.TextEncodingType)
 			End If
-			_DataRow("TPE2 information") = EncodingConvert(_Encoding, encoding.default, TPE2.Band)
+			_DataRow("TPE2 information") = EncodingConvert(_Encoding, Encoding.Default, TPE2.Band)
 		End If
 	End Sub
 
@@ -566,7 +566,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TPE3.TextEncodingType)
 			End If
-			_DataRow("TPE3 information") = EncodingConvert(_Encoding, encoding.default, TPE3.Conductor)
+			_DataRow("TPE3 information") = EncodingConvert(_Encoding, Encoding.Default, TPE3.Conductor)
 		End If
 	End Sub
 
@@ -577,7 +577,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TPE4.TextEncodingType)
 			End If
-			_DataRow("TPE4 information") = EncodingConvert(_Encoding, encoding.default, TPE4.InterpretedBy)
+			_DataRow("TPE4 information") = EncodingConvert(_Encoding, Encoding.Default, TPE4.InterpretedBy)
 		End If
 	End Sub
 
@@ -588,8 +588,8 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TPOS.TextEncodingType)
 			End If
-			_DataRow("TPOS1 information") = EncodingConvert(_Encoding, encoding.default, TPOS.PartNum)
-			_DataRow("TPOS2 information") = EncodingConvert(_Encoding, encoding.default, TPOS.PartCount)
+			_DataRow("TPOS1 information") = EncodingConvert(_Encoding, Encoding.Default, TPOS.PartNum)
+			_DataRow("TPOS2 information") = EncodingConvert(_Encoding, Encoding.Default, TPOS.PartCount)
 		End If
 	End Sub
 
@@ -600,7 +600,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TPUB.TextEncodingType)
 			End If
-			_DataRow("TPUB information") = EncodingConvert(_Encoding, encoding.default, TPUB.Publisher)
+			_DataRow("TPUB information") = EncodingConvert(_Encoding, Encoding.Default, TPUB.Publisher)
 		End If
 	End Sub
 
@@ -611,8 +611,8 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TRCK.TextEncodingType)
 			End If
-			_DataRow("TRCK1 information") = EncodingConvert(_Encoding, encoding.default, TRCK.TrackNum)
-			_DataRow("TRCK2 information") = EncodingConvert(_Encoding, encoding.default, TRCK.TrackCount)
+			_DataRow("TRCK1 information") = EncodingConvert(_Encoding, Encoding.Default, TRCK.TrackNum)
+			_DataRow("TRCK2 information") = EncodingConvert(_Encoding, Encoding.Default, TRCK.TrackCount)
 		End If
 	End Sub
 
@@ -634,7 +634,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TRSN.TextEncodingType)
 			End If
-			_DataRow("TRSN information") = EncodingConvert(_Encoding, encoding.default, TRSN.InternetRadioStationName)
+			_DataRow("TRSN information") = EncodingConvert(_Encoding, Encoding.Default, TRSN.InternetRadioStationName)
 		End If
 	End Sub
 
@@ -645,7 +645,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TRSO.TextEncodingType)
 			End If
-			_DataRow("TRSO information") = EncodingConvert(_Encoding, encoding.default, TRSO.InternetRadioStationOwner)
+			_DataRow("TRSO information") = EncodingConvert(_Encoding, Encoding.Default, TRSO.InternetRadioStationOwner)
 		End If
 	End Sub
 
@@ -668,7 +668,7 @@ Public Class NTableAdapter
 				_Encoding = TextEncodingTypeToEncoding(TSRC.TextEncodingType)
 			End If
 			_DataRow("TSRC information") = _
-				EncodingConvert(_Encoding, encoding.default, TSRC.InternationalStandardRecordingCode)
+				EncodingConvert(_Encoding, Encoding.Default, TSRC.InternationalStandardRecordingCode)
 		End If
 	End Sub
 
@@ -679,7 +679,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TSSE.TextEncodingType)
 			End If
-			_DataRow("TSSE information") = EncodingConvert(_Encoding, encoding.default, TSSE.EncoderSettings)
+			_DataRow("TSSE information") = EncodingConvert(_Encoding, Encoding.Default, TSSE.EncoderSettings)
 		End If
 	End Sub
 
@@ -690,7 +690,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = TextEncodingTypeToEncoding(TYER.TextEncodingType)
 			End If
-			_DataRow("TYER information") = EncodingConvert(_Encoding, encoding.default, TYER.Year)
+			_DataRow("TYER information") = EncodingConvert(_Encoding, Encoding.Default, TYER.Year)
 		End If
 	End Sub
 
@@ -712,7 +712,7 @@ Public Class NTableAdapter
 				' the default here.
 				_Encoding = Encoding.GetEncoding("iso-8859-1")
 			End If
-			_DataRow("WCOM URL") = EncodingConvert(_Encoding, encoding.default, strWCOM)
+			_DataRow("WCOM URL") = EncodingConvert(_Encoding, Encoding.Default, strWCOM)
 		End If
 	End Sub
 
@@ -723,7 +723,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = Encoding.GetEncoding("iso-8859-1")
 			End If
-			_DataRow("WCOP URL") = EncodingConvert(_Encoding, encoding.default, WCOP.WebAddress)
+			_DataRow("WCOP URL") = EncodingConvert(_Encoding, Encoding.Default, WCOP.WebAddress)
 		End If
 	End Sub
 
@@ -734,7 +734,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = Encoding.GetEncoding("iso-8859-1")
 			End If
-			_DataRow("WOAF URL") = EncodingConvert(_Encoding, encoding.default, WOAF.WebAddress)
+			_DataRow("WOAF URL") = EncodingConvert(_Encoding, Encoding.Default, WOAF.WebAddress)
 		End If
 	End Sub
 
@@ -752,7 +752,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = Encoding.GetEncoding("iso-8859-1")
 			End If
-			_DataRow("WOAR URL") = EncodingConvert(_Encoding, encoding.default, strWOAR)
+			_DataRow("WOAR URL") = EncodingConvert(_Encoding, Encoding.Default, strWOAR)
 		End If
 	End Sub
 
@@ -763,7 +763,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = Encoding.GetEncoding("iso-8859-1")
 			End If
-			_DataRow("WOAS URL") = EncodingConvert(_Encoding, encoding.default, WOAS.WebAddress)
+			_DataRow("WOAS URL") = EncodingConvert(_Encoding, Encoding.Default, WOAS.WebAddress)
 		End If
 	End Sub
 
@@ -774,7 +774,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = Encoding.GetEncoding("iso-8859-1")
 			End If
-			_DataRow("WORS URL") = EncodingConvert(_Encoding, encoding.default, WORS.WebAddress)
+			_DataRow("WORS URL") = EncodingConvert(_Encoding, Encoding.Default, WORS.WebAddress)
 		End If
 	End Sub
 
@@ -785,7 +785,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = Encoding.GetEncoding("iso-8859-1")
 			End If
-			_DataRow("WPAY URL") = EncodingConvert(_Encoding, encoding.default, WPAY.WebAddress)
+			_DataRow("WPAY URL") = EncodingConvert(_Encoding, Encoding.Default, WPAY.WebAddress)
 		End If
 	End Sub
 
@@ -796,7 +796,7 @@ Public Class NTableAdapter
 			If _Encoding Is Nothing Then
 				_Encoding = Encoding.GetEncoding("iso-8859-1")
 			End If
-			_DataRow("WPUB URL") = EncodingConvert(_Encoding, encoding.default, WPUB.WebAddress)
+			_DataRow("WPUB URL") = EncodingConvert(_Encoding, Encoding.Default, WPUB.WebAddress)
 		End If
 	End Sub
 
@@ -947,7 +947,7 @@ Public Class NTableAdapter
 		Else
 			Dim TALB As New ID3AlbumFrame("")
 			TALB.TextEncodingType = EncodingToTextEncodingType(_Encoding)
-			TALB.Album = EncodingConvert(Encoding.default, _Encoding, _DataRow("TALB information", DataRowVersion.Current).ToString)
+			TALB.Album = EncodingConvert(Encoding.Default, _Encoding, _DataRow("TALB information", DataRowVersion.Current).ToString)
 			Dim tempFrameCollection As New ID3FrameCollection
 			tempFrameCollection.Add(TALB)
 			_UltraID3.ID3v23Tag.Frames.ReplaceFrames(tempFrameCollection, FrameTypes.Album)
